@@ -118,6 +118,7 @@ Partial Public Class Form1
         Me.SelectReport.ImeMode = CType(resources.GetObject("SelectReport.ImeMode"), System.Windows.Forms.ImeMode)
         Me.SelectReport.IntegralHeight = CType(resources.GetObject("SelectReport.IntegralHeight"), Boolean)
         Me.SelectReport.ItemHeight = CType(resources.GetObject("SelectReport.ItemHeight"), Integer)
+        Me.SelectReport.Items.AddRange(New Object() {resources.GetString("SelectReport.Items"), resources.GetString("SelectReport.Items1"), resources.GetString("SelectReport.Items2"), resources.GetString("SelectReport.Items3"), resources.GetString("SelectReport.Items4"), resources.GetString("SelectReport.Items5"), resources.GetString("SelectReport.Items6"), resources.GetString("SelectReport.Items7"), resources.GetString("SelectReport.Items8"), resources.GetString("SelectReport.Items9")})
         Me.SelectReport.Location = CType(resources.GetObject("SelectReport.Location"), System.Drawing.Point)
         Me.SelectReport.MaxDropDownItems = CType(resources.GetObject("SelectReport.MaxDropDownItems"), Integer)
         Me.SelectReport.MaxLength = CType(resources.GetObject("SelectReport.MaxLength"), Integer)

@@ -6,13 +6,6 @@ Imports CrystalDecisions.CrystalReports.Engine
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Const HWND_BROADCAST = 65535
-
-    Private Declare Function GetSystemDefaultLCID Lib "kernel32" () As Int32
-    Private Declare Function SetLocaleInfo Lib "kernel32" Alias "SetLocaleInfoA" (ByVal Locale As Integer, ByVal LCType As Integer, ByVal lpLCData As String) As Boolean
-    Private Declare Function GetLocaleInfo Lib "kernel32" Alias "GetLocaleInfoA" (ByVal Locale As Integer, ByVal LCType As Integer, ByVal lpLCData As String, ByVal cchData As Integer) As Integer
-    Private Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-
     ''' <summary>
     ''' Returns 0 for an empty list. A 1x1 bitmap only supplies a Graphics object to measure with.
     ''' </summary>
@@ -187,6 +180,25 @@ Partial Public Class Form1
             RegValue = reg.GetValue(ValueName)
         End If
     End Function
+
+    ''' <summary>
+    ''' Step 2: the chosen database becomes C:\Temp\printSaverAll.mdb, the master copy that Update
+    ''' trims from.
+    ''' </summary>
+    Private Sub SelectDB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectDB.Click
+        If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then
+            CopyMasterDB(OpenFileDialog1.FileName)
+        End If
+    End Sub
+
+    Private Sub CopyMasterDB(ByVal source As String)
+        On Error Resume Next
+        Dim FSO As Object
+        Dim file As Object
+        FSO = CreateObject("Scripting.FileSystemObject")
+        file = FSO.GetFile(source)
+        file.Copy("C:\Temp\printSaverAll.mdb")
+    End Sub
 
     Private Sub cmdUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUpdate.Click
         Dim DBC As New Connection

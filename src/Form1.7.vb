@@ -8,9 +8,6 @@ Imports System.Data.OleDb
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
-    Private crExportOptions As CrystalDecisions.Shared.ExportOptions
-    Private crDiskFileDestinationOptions As CrystalDecisions.Shared.DiskFileDestinationOptions
-
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Call ExportReport()

@@ -11,10 +11,13 @@ Imports Microsoft.Win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Const HWND_BROADCAST As Int32 = &HFFFF
-
-    Private crExportOptions As CrystalDecisions.Shared.ExportOptions
-    Private crDiskFileDestinationOptions As CrystalDecisions.Shared.DiskFileDestinationOptions
+    ''' <summary>
+    ''' The unattended run's step 2: the tracker's own database in its folder (TextBox3) becomes the
+    ''' master copy, without asking.
+    ''' </summary>
+    Private Sub AutoSelectDB()
+        CopyMasterDB(TextBox3.Text & "printSaver.mdb")
+    End Sub
 
     Private Sub AutocmdUpdate()
         Dim sConnect As String

@@ -10,13 +10,6 @@ Imports CrystalDecisions.Windows
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-    Private crExportOptions As CrystalDecisions.Shared.ExportOptions
-    Private crDiskFileDestinationOptions As CrystalDecisions.Shared.DiskFileDestinationOptions
-
-#End Region
-
     Public Sub AutoExportReport()
         Dim fso, autorun, newFolder
         Dim strOutputReportName, strFileDirs As String

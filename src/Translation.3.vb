@@ -45,13 +45,13 @@ Partial Public Class Translation
         ' The Then branch is empty on purpose. If any of the 32 translation boxes has text,
         ' execution falls through to the full save below. Only when all are blank does the Else
         ' branch reset the table to the default captions and leave.
-        If Trim(TextPN_2.Text) <> "" Or Trim(TextPN_3.Text) <> "" Or Trim(TextPN_4.Text) <> "" Or Trim(TextPN_5.Text) <> "" Or _
-            Trim(TextPN_6.Text) <> "" Or Trim(TextPN_7.Text) <> "" Or Trim(TextPN_8.Text) <> "" _
-            Or Trim(TextPN_9.Text) <> "" Or Trim(TextPN_10.Text) <> "" Or Trim(TextPN_11.Text) <> "" Or Trim(TextPN_12.Text) <> "" Or Trim(TextPN_13.Text) <> "" Or Trim(TextPN_14.Text) <> "" Or _
-            Trim(TextPN_15.Text) <> "" Or Trim(TextPN_16.Text) <> "" Or Trim(TextPN_17.Text) <> "" Or Trim(TextPN_18.Text) <> "" Or _
-            Trim(TextPN_19.Text) <> "" Or Trim(TextPN_20.Text) <> "" Or Trim(TextPN_21.Text) <> "" Or Trim(TextPN_22.Text) <> "" Or _
-            Trim(TextPN_23.Text) <> "" Or Trim(TextPN_24.Text) <> "" Or Trim(TextPN_25.Text) <> "" Or Trim(TextPN_26.Text) <> "" Or Trim(TextPN_27.Text) <> "" Or Trim(TextPN_28.Text) <> "" Or Trim(TextPN_29.Text) <> "" Or Trim(TextPN_30.Text) <> "" Or Trim(TextPN_31.Text) <> "" Or _
-            Trim(TextPN_32.Text) <> "" Or Trim(TextPN_33.Text) <> "" _
+        If Trim(_TextPN_2.Text) <> "" Or Trim(_TextPN_3.Text) <> "" Or Trim(_TextPN_4.Text) <> "" Or Trim(_TextPN_5.Text) <> "" Or _
+            Trim(_TextPN_6.Text) <> "" Or Trim(_TextPN_7.Text) <> "" Or Trim(_TextPN_8.Text) <> "" _
+            Or Trim(_TextPN_9.Text) <> "" Or Trim(_TextPN_10.Text) <> "" Or Trim(_TextPN_11.Text) <> "" Or Trim(_TextPN_12.Text) <> "" Or Trim(_TextPN_13.Text) <> "" Or Trim(_TextPN_14.Text) <> "" Or _
+            Trim(_TextPN_15.Text) <> "" Or Trim(_TextPN_16.Text) <> "" Or Trim(_TextPN_17.Text) <> "" Or Trim(_TextPN_18.Text) <> "" Or _
+            Trim(_TextPN_19.Text) <> "" Or Trim(_TextPN_20.Text) <> "" Or Trim(_TextPN_21.Text) <> "" Or Trim(_TextPN_22.Text) <> "" Or _
+            Trim(_TextPN_23.Text) <> "" Or Trim(_TextPN_24.Text) <> "" Or Trim(_TextPN_25.Text) <> "" Or Trim(_TextPN_26.Text) <> "" Or Trim(_TextPN_27.Text) <> "" Or Trim(_TextPN_28.Text) <> "" Or Trim(_TextPN_29.Text) <> "" Or Trim(_TextPN_30.Text) <> "" Or Trim(_TextPN_31.Text) <> "" Or _
+            Trim(_TextPN_32.Text) <> "" Or Trim(_TextPN_33.Text) <> "" _
             Then
         Else
             ConnS = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
@@ -67,12 +67,12 @@ Partial Public Class Translation
                 .Execute()
             End With
 
-            ' The 32 columns take LabelPS_2 through LabelPS_33 in order. The column list and the
+            ' The 32 columns take _LabelPS_2 through _LabelPS_33 in order. The column list and the
             ' value list must stay in the same sequence.
-            SQLS = "INSERT INTO Report (PrintedDate, LastModified, ReportDescription, Total, Computerr, Documentr, Printerr, Plotter, SquareFeet, Client, Userr, Submitted, Dater, Pagesr, Duplexr, Colorr, Savings, Costr, Groupr, PaperWidthr, PaperLengthr, PaperSizer, SumofTotalPages, SumofTotalSquareFeet, byr, Graph, PrintedJobsCostTopFive, PrintedJobsCostSummary, PrintedJobsCostDetail, DeletedJobsSavingsSummary, DeletedJobsSavingsDetail, Customized) Values ('" & Trim(LabelPS_2.Text) & "', '" & Trim(LabelPS_3.Text) & "', '" & Trim(LabelPS_4.Text) & "', '" & Trim(LabelPS_5.Text) & "', '" & Trim(LabelPS_6.Text) & "', '" & Trim(LabelPS_7.Text) _
-                  & "', '" & Trim(LabelPS_8.Text) & "', '" & Trim(LabelPS_9.Text) & "', '" & Trim(LabelPS_10.Text) & "', '" & Trim(LabelPS_11.Text) & "', '" & Trim(LabelPS_12.Text) & "', '" & Trim(LabelPS_13.Text) & "', '" & Trim(LabelPS_14.Text) & "', '" & Trim(LabelPS_15.Text) & "', '" & Trim(LabelPS_16.Text) _
-                  & "', '" & Trim(LabelPS_17.Text) & "', '" & Trim(LabelPS_18.Text) & "', '" & Trim(LabelPS_19.Text) & "', '" & Trim(LabelPS_20.Text) & "', '" & Trim(LabelPS_21.Text) & "', '" & Trim(LabelPS_22.Text) & "', '" & Trim(LabelPS_23.Text) & "', '" & Trim(LabelPS_24.Text) & "', '" & Trim(LabelPS_25.Text) _
-                  & "', '" & Trim(LabelPS_26.Text) & "', '" & Trim(LabelPS_27.Text) & "', '" & Trim(LabelPS_28.Text) & "', '" & Trim(LabelPS_29.Text) & "', '" & Trim(LabelPS_30.Text) & "', '" & Trim(LabelPS_31.Text) & "', '" & Trim(LabelPS_32.Text) & "', '" & Trim(LabelPS_33.Text) & "')"
+            SQLS = "INSERT INTO Report (PrintedDate, LastModified, ReportDescription, Total, Computerr, Documentr, Printerr, Plotter, SquareFeet, Client, Userr, Submitted, Dater, Pagesr, Duplexr, Colorr, Savings, Costr, Groupr, PaperWidthr, PaperLengthr, PaperSizer, SumofTotalPages, SumofTotalSquareFeet, byr, Graph, PrintedJobsCostTopFive, PrintedJobsCostSummary, PrintedJobsCostDetail, DeletedJobsSavingsSummary, DeletedJobsSavingsDetail, Customized) Values ('" & Trim(_LabelPS_2.Text) & "', '" & Trim(_LabelPS_3.Text) & "', '" & Trim(_LabelPS_4.Text) & "', '" & Trim(_LabelPS_5.Text) & "', '" & Trim(_LabelPS_6.Text) & "', '" & Trim(_LabelPS_7.Text) _
+                  & "', '" & Trim(_LabelPS_8.Text) & "', '" & Trim(_LabelPS_9.Text) & "', '" & Trim(_LabelPS_10.Text) & "', '" & Trim(_LabelPS_11.Text) & "', '" & Trim(_LabelPS_12.Text) & "', '" & Trim(_LabelPS_13.Text) & "', '" & Trim(_LabelPS_14.Text) & "', '" & Trim(_LabelPS_15.Text) & "', '" & Trim(_LabelPS_16.Text) _
+                  & "', '" & Trim(_LabelPS_17.Text) & "', '" & Trim(_LabelPS_18.Text) & "', '" & Trim(_LabelPS_19.Text) & "', '" & Trim(_LabelPS_20.Text) & "', '" & Trim(_LabelPS_21.Text) & "', '" & Trim(_LabelPS_22.Text) & "', '" & Trim(_LabelPS_23.Text) & "', '" & Trim(_LabelPS_24.Text) & "', '" & Trim(_LabelPS_25.Text) _
+                  & "', '" & Trim(_LabelPS_26.Text) & "', '" & Trim(_LabelPS_27.Text) & "', '" & Trim(_LabelPS_28.Text) & "', '" & Trim(_LabelPS_29.Text) & "', '" & Trim(_LabelPS_30.Text) & "', '" & Trim(_LabelPS_31.Text) & "', '" & Trim(_LabelPS_32.Text) & "', '" & Trim(_LabelPS_33.Text) & "')"
 
             With Com
                 .CommandText = SQLS
@@ -93,84 +93,84 @@ Partial Public Class Translation
         If GroupList.Text <> "" And GroupList.Text <> "English" Then
             d1 = ""
             FileOpen(1, App_Path() & "Config\" & GroupList.Text, OpenMode.Output)
-            PrintLine(1, d1 & Trim(TextPN_2.Text) & "|" & Trim(TextPN_3.Text) & "|" & Trim(TextPN_4.Text) & "|" & Trim(TextPN_5.Text) & "|" & Trim(TextPN_6.Text) & "|" & Trim(TextPN_7.Text) & "|" & Trim(TextPN_8.Text) & "|" & Trim(TextPN_9.Text) & "|" & Trim(TextPN_10.Text) & "|" & Trim(TextPN_11.Text) & "|" & Trim(TextPN_12.Text) & "|" & _
-            Trim(TextPN_13.Text) & "|" & Trim(TextPN_14.Text) & "|" & Trim(TextPN_15.Text) & "|" & Trim(TextPN_16.Text) & "|" & Trim(TextPN_17.Text) & "|" & Trim(TextPN_18.Text) & "|" & Trim(TextPN_19.Text) & "|" & Trim(TextPN_20.Text) & "|" & Trim(TextPN_21.Text) & "|" & Trim(TextPN_22.Text) & "|" & Trim(TextPN_23.Text) & "|" & Trim(TextPN_24.Text) & "|" & Trim(TextPN_25.Text) & "|" & Trim(TextPN_26.Text) & "|" & Trim(TextPN_27.Text) & "|" & Trim(TextPN_28.Text) & "|" & Trim(TextPN_29.Text) & "|" & Trim(TextPN_30.Text) & "|" & Trim(TextPN_31.Text) & "|" & Trim(TextPN_32.Text) & "|" & Trim(TextPN_33.Text))
+            PrintLine(1, d1 & Trim(_TextPN_2.Text) & "|" & Trim(_TextPN_3.Text) & "|" & Trim(_TextPN_4.Text) & "|" & Trim(_TextPN_5.Text) & "|" & Trim(_TextPN_6.Text) & "|" & Trim(_TextPN_7.Text) & "|" & Trim(_TextPN_8.Text) & "|" & Trim(_TextPN_9.Text) & "|" & Trim(_TextPN_10.Text) & "|" & Trim(_TextPN_11.Text) & "|" & Trim(_TextPN_12.Text) & "|" & _
+            Trim(_TextPN_13.Text) & "|" & Trim(_TextPN_14.Text) & "|" & Trim(_TextPN_15.Text) & "|" & Trim(_TextPN_16.Text) & "|" & Trim(_TextPN_17.Text) & "|" & Trim(_TextPN_18.Text) & "|" & Trim(_TextPN_19.Text) & "|" & Trim(_TextPN_20.Text) & "|" & Trim(_TextPN_21.Text) & "|" & Trim(_TextPN_22.Text) & "|" & Trim(_TextPN_23.Text) & "|" & Trim(_TextPN_24.Text) & "|" & Trim(_TextPN_25.Text) & "|" & Trim(_TextPN_26.Text) & "|" & Trim(_TextPN_27.Text) & "|" & Trim(_TextPN_28.Text) & "|" & Trim(_TextPN_29.Text) & "|" & Trim(_TextPN_30.Text) & "|" & Trim(_TextPN_31.Text) & "|" & Trim(_TextPN_32.Text) & "|" & Trim(_TextPN_33.Text))
             FileClose(1)
         End If
 
         ' Each line is index|caption|translation, with index running from 2 to 33 to match the
-        ' control suffix. For example, 5|<LabelPS_5 text>|<TextPN_5 text>. The file was emptied
+        ' control suffix. For example, 5|<_LabelPS_5 text>|<_TextPN_5 text>. The file was emptied
         ' above, so Append here rebuilds it from scratch.
         FileOpen(1, App_Path() & "Config\treport", OpenMode.Append)
-        PrintLine(1, 2 & "|" & Trim(LabelPS_2.Text) & "|" & Trim(TextPN_2.Text))
-        PrintLine(1, 3 & "|" & Trim(LabelPS_3.Text) & "|" & Trim(TextPN_3.Text))
-        PrintLine(1, 4 & "|" & Trim(LabelPS_4.Text) & "|" & Trim(TextPN_4.Text))
-        PrintLine(1, 5 & "|" & Trim(LabelPS_5.Text) & "|" & Trim(TextPN_5.Text))
-        PrintLine(1, 6 & "|" & Trim(LabelPS_6.Text) & "|" & Trim(TextPN_6.Text))
-        PrintLine(1, 7 & "|" & Trim(LabelPS_7.Text) & "|" & Trim(TextPN_7.Text))
-        PrintLine(1, 8 & "|" & Trim(LabelPS_8.Text) & "|" & Trim(TextPN_8.Text))
-        PrintLine(1, 9 & "|" & Trim(LabelPS_9.Text) & "|" & Trim(TextPN_9.Text))
-        PrintLine(1, 10 & "|" & Trim(LabelPS_10.Text) & "|" & Trim(TextPN_10.Text))
-        PrintLine(1, 11 & "|" & Trim(LabelPS_11.Text) & "|" & Trim(TextPN_11.Text))
-        PrintLine(1, 12 & "|" & Trim(LabelPS_12.Text) & "|" & Trim(TextPN_12.Text))
-        PrintLine(1, 13 & "|" & Trim(LabelPS_13.Text) & "|" & Trim(TextPN_13.Text))
-        PrintLine(1, 14 & "|" & Trim(LabelPS_14.Text) & "|" & Trim(TextPN_14.Text))
-        PrintLine(1, 15 & "|" & Trim(LabelPS_15.Text) & "|" & Trim(TextPN_15.Text))
-        PrintLine(1, 16 & "|" & Trim(LabelPS_16.Text) & "|" & Trim(TextPN_16.Text))
-        PrintLine(1, 17 & "|" & Trim(LabelPS_17.Text) & "|" & Trim(TextPN_17.Text))
-        PrintLine(1, 18 & "|" & Trim(LabelPS_18.Text) & "|" & Trim(TextPN_18.Text))
-        PrintLine(1, 19 & "|" & Trim(LabelPS_19.Text) & "|" & Trim(TextPN_19.Text))
-        PrintLine(1, 20 & "|" & Trim(LabelPS_20.Text) & "|" & Trim(TextPN_20.Text))
-        PrintLine(1, 21 & "|" & Trim(LabelPS_21.Text) & "|" & Trim(TextPN_21.Text))
-        PrintLine(1, 22 & "|" & Trim(LabelPS_22.Text) & "|" & Trim(TextPN_22.Text))
-        PrintLine(1, 23 & "|" & Trim(LabelPS_23.Text) & "|" & Trim(TextPN_23.Text))
-        PrintLine(1, 24 & "|" & Trim(LabelPS_24.Text) & "|" & Trim(TextPN_24.Text))
-        PrintLine(1, 25 & "|" & Trim(LabelPS_25.Text) & "|" & Trim(TextPN_25.Text))
-        PrintLine(1, 26 & "|" & Trim(LabelPS_26.Text) & "|" & Trim(TextPN_26.Text))
-        PrintLine(1, 27 & "|" & Trim(LabelPS_27.Text) & "|" & Trim(TextPN_27.Text))
-        PrintLine(1, 28 & "|" & Trim(LabelPS_28.Text) & "|" & Trim(TextPN_28.Text))
-        PrintLine(1, 29 & "|" & Trim(LabelPS_29.Text) & "|" & Trim(TextPN_29.Text))
-        PrintLine(1, 30 & "|" & Trim(LabelPS_30.Text) & "|" & Trim(TextPN_30.Text))
-        PrintLine(1, 31 & "|" & Trim(LabelPS_31.Text) & "|" & Trim(TextPN_31.Text))
-        PrintLine(1, 32 & "|" & Trim(LabelPS_32.Text) & "|" & Trim(TextPN_32.Text))
-        PrintLine(1, 33 & "|" & Trim(LabelPS_33.Text) & "|" & Trim(TextPN_33.Text))
+        PrintLine(1, 2 & "|" & Trim(_LabelPS_2.Text) & "|" & Trim(_TextPN_2.Text))
+        PrintLine(1, 3 & "|" & Trim(_LabelPS_3.Text) & "|" & Trim(_TextPN_3.Text))
+        PrintLine(1, 4 & "|" & Trim(_LabelPS_4.Text) & "|" & Trim(_TextPN_4.Text))
+        PrintLine(1, 5 & "|" & Trim(_LabelPS_5.Text) & "|" & Trim(_TextPN_5.Text))
+        PrintLine(1, 6 & "|" & Trim(_LabelPS_6.Text) & "|" & Trim(_TextPN_6.Text))
+        PrintLine(1, 7 & "|" & Trim(_LabelPS_7.Text) & "|" & Trim(_TextPN_7.Text))
+        PrintLine(1, 8 & "|" & Trim(_LabelPS_8.Text) & "|" & Trim(_TextPN_8.Text))
+        PrintLine(1, 9 & "|" & Trim(_LabelPS_9.Text) & "|" & Trim(_TextPN_9.Text))
+        PrintLine(1, 10 & "|" & Trim(_LabelPS_10.Text) & "|" & Trim(_TextPN_10.Text))
+        PrintLine(1, 11 & "|" & Trim(_LabelPS_11.Text) & "|" & Trim(_TextPN_11.Text))
+        PrintLine(1, 12 & "|" & Trim(_LabelPS_12.Text) & "|" & Trim(_TextPN_12.Text))
+        PrintLine(1, 13 & "|" & Trim(_LabelPS_13.Text) & "|" & Trim(_TextPN_13.Text))
+        PrintLine(1, 14 & "|" & Trim(_LabelPS_14.Text) & "|" & Trim(_TextPN_14.Text))
+        PrintLine(1, 15 & "|" & Trim(_LabelPS_15.Text) & "|" & Trim(_TextPN_15.Text))
+        PrintLine(1, 16 & "|" & Trim(_LabelPS_16.Text) & "|" & Trim(_TextPN_16.Text))
+        PrintLine(1, 17 & "|" & Trim(_LabelPS_17.Text) & "|" & Trim(_TextPN_17.Text))
+        PrintLine(1, 18 & "|" & Trim(_LabelPS_18.Text) & "|" & Trim(_TextPN_18.Text))
+        PrintLine(1, 19 & "|" & Trim(_LabelPS_19.Text) & "|" & Trim(_TextPN_19.Text))
+        PrintLine(1, 20 & "|" & Trim(_LabelPS_20.Text) & "|" & Trim(_TextPN_20.Text))
+        PrintLine(1, 21 & "|" & Trim(_LabelPS_21.Text) & "|" & Trim(_TextPN_21.Text))
+        PrintLine(1, 22 & "|" & Trim(_LabelPS_22.Text) & "|" & Trim(_TextPN_22.Text))
+        PrintLine(1, 23 & "|" & Trim(_LabelPS_23.Text) & "|" & Trim(_TextPN_23.Text))
+        PrintLine(1, 24 & "|" & Trim(_LabelPS_24.Text) & "|" & Trim(_TextPN_24.Text))
+        PrintLine(1, 25 & "|" & Trim(_LabelPS_25.Text) & "|" & Trim(_TextPN_25.Text))
+        PrintLine(1, 26 & "|" & Trim(_LabelPS_26.Text) & "|" & Trim(_TextPN_26.Text))
+        PrintLine(1, 27 & "|" & Trim(_LabelPS_27.Text) & "|" & Trim(_TextPN_27.Text))
+        PrintLine(1, 28 & "|" & Trim(_LabelPS_28.Text) & "|" & Trim(_TextPN_28.Text))
+        PrintLine(1, 29 & "|" & Trim(_LabelPS_29.Text) & "|" & Trim(_TextPN_29.Text))
+        PrintLine(1, 30 & "|" & Trim(_LabelPS_30.Text) & "|" & Trim(_TextPN_30.Text))
+        PrintLine(1, 31 & "|" & Trim(_LabelPS_31.Text) & "|" & Trim(_TextPN_31.Text))
+        PrintLine(1, 32 & "|" & Trim(_LabelPS_32.Text) & "|" & Trim(_TextPN_32.Text))
+        PrintLine(1, 33 & "|" & Trim(_LabelPS_33.Text) & "|" & Trim(_TextPN_33.Text))
 
         ' Apostrophes are doubled only after the treport and language lines are written, so the
         ' files keep the text as typed and only the SQL literals get the escaped form. For
         ' example, it's becomes it''s. The escaped text is written back into the boxes, which is
         ' what the form shows until it closes.
-        If InStr(Trim(TextPN_2.Text), "'") <> 0 Then TextPN_2.Text = Replace(Trim(TextPN_2.Text), "'", "''")
-        If InStr(Trim(TextPN_3.Text), "'") <> 0 Then TextPN_3.Text = Replace(Trim(TextPN_3.Text), "'", "''")
-        If InStr(Trim(TextPN_4.Text), "'") <> 0 Then TextPN_4.Text = Replace(Trim(TextPN_4.Text), "'", "''")
-        If InStr(Trim(TextPN_5.Text), "'") <> 0 Then TextPN_5.Text = Replace(Trim(TextPN_5.Text), "'", "''")
-        If InStr(Trim(TextPN_6.Text), "'") <> 0 Then TextPN_6.Text = Replace(Trim(TextPN_6.Text), "'", "''")
-        If InStr(Trim(TextPN_7.Text), "'") <> 0 Then TextPN_7.Text = Replace(Trim(TextPN_7.Text), "'", "''")
-        If InStr(Trim(TextPN_8.Text), "'") <> 0 Then TextPN_8.Text = Replace(Trim(TextPN_8.Text), "'", "''")
-        If InStr(Trim(TextPN_9.Text), "'") <> 0 Then TextPN_9.Text = Replace(Trim(TextPN_9.Text), "'", "''")
-        If InStr(Trim(TextPN_10.Text), "'") <> 0 Then TextPN_10.Text = Replace(Trim(TextPN_10.Text), "'", "''")
-        If InStr(Trim(TextPN_11.Text), "'") <> 0 Then TextPN_11.Text = Replace(Trim(TextPN_11.Text), "'", "''")
-        If InStr(Trim(TextPN_12.Text), "'") <> 0 Then TextPN_12.Text = Replace(Trim(TextPN_12.Text), "'", "''")
-        If InStr(Trim(TextPN_13.Text), "'") <> 0 Then TextPN_13.Text = Replace(Trim(TextPN_13.Text), "'", "''")
-        If InStr(Trim(TextPN_14.Text), "'") <> 0 Then TextPN_14.Text = Replace(Trim(TextPN_14.Text), "'", "''")
-        If InStr(Trim(TextPN_15.Text), "'") <> 0 Then TextPN_15.Text = Replace(Trim(TextPN_15.Text), "'", "''")
-        If InStr(Trim(TextPN_16.Text), "'") <> 0 Then TextPN_16.Text = Replace(Trim(TextPN_16.Text), "'", "''")
-        If InStr(Trim(TextPN_17.Text), "'") <> 0 Then TextPN_17.Text = Replace(Trim(TextPN_17.Text), "'", "''")
-        If InStr(Trim(TextPN_18.Text), "'") <> 0 Then TextPN_18.Text = Replace(Trim(TextPN_18.Text), "'", "''")
-        If InStr(Trim(TextPN_19.Text), "'") <> 0 Then TextPN_19.Text = Replace(Trim(TextPN_19.Text), "'", "''")
-        If InStr(Trim(TextPN_20.Text), "'") <> 0 Then TextPN_20.Text = Replace(Trim(TextPN_20.Text), "'", "''")
-        If InStr(Trim(TextPN_21.Text), "'") <> 0 Then TextPN_21.Text = Replace(Trim(TextPN_21.Text), "'", "''")
-        If InStr(Trim(TextPN_22.Text), "'") <> 0 Then TextPN_22.Text = Replace(Trim(TextPN_22.Text), "'", "''")
-        If InStr(Trim(TextPN_23.Text), "'") <> 0 Then TextPN_23.Text = Replace(Trim(TextPN_23.Text), "'", "''")
-        If InStr(Trim(TextPN_24.Text), "'") <> 0 Then TextPN_24.Text = Replace(Trim(TextPN_24.Text), "'", "''")
-        If InStr(Trim(TextPN_25.Text), "'") <> 0 Then TextPN_25.Text = Replace(Trim(TextPN_25.Text), "'", "''")
-        If InStr(Trim(TextPN_26.Text), "'") <> 0 Then TextPN_26.Text = Replace(Trim(TextPN_26.Text), "'", "''")
-        If InStr(Trim(TextPN_27.Text), "'") <> 0 Then TextPN_27.Text = Replace(Trim(TextPN_27.Text), "'", "''")
-        If InStr(Trim(TextPN_28.Text), "'") <> 0 Then TextPN_28.Text = Replace(Trim(TextPN_28.Text), "'", "''")
-        If InStr(Trim(TextPN_29.Text), "'") <> 0 Then TextPN_29.Text = Replace(Trim(TextPN_29.Text), "'", "''")
-        If InStr(Trim(TextPN_30.Text), "'") <> 0 Then TextPN_30.Text = Replace(Trim(TextPN_30.Text), "'", "''")
-        If InStr(Trim(TextPN_31.Text), "'") <> 0 Then TextPN_31.Text = Replace(Trim(TextPN_31.Text), "'", "''")
-        If InStr(Trim(TextPN_32.Text), "'") <> 0 Then TextPN_32.Text = Replace(Trim(TextPN_32.Text), "'", "''")
-        If InStr(Trim(TextPN_33.Text), "'") <> 0 Then TextPN_33.Text = Replace(Trim(TextPN_33.Text), "'", "''")
+        If InStr(Trim(_TextPN_2.Text), "'") <> 0 Then _TextPN_2.Text = Replace(Trim(_TextPN_2.Text), "'", "''")
+        If InStr(Trim(_TextPN_3.Text), "'") <> 0 Then _TextPN_3.Text = Replace(Trim(_TextPN_3.Text), "'", "''")
+        If InStr(Trim(_TextPN_4.Text), "'") <> 0 Then _TextPN_4.Text = Replace(Trim(_TextPN_4.Text), "'", "''")
+        If InStr(Trim(_TextPN_5.Text), "'") <> 0 Then _TextPN_5.Text = Replace(Trim(_TextPN_5.Text), "'", "''")
+        If InStr(Trim(_TextPN_6.Text), "'") <> 0 Then _TextPN_6.Text = Replace(Trim(_TextPN_6.Text), "'", "''")
+        If InStr(Trim(_TextPN_7.Text), "'") <> 0 Then _TextPN_7.Text = Replace(Trim(_TextPN_7.Text), "'", "''")
+        If InStr(Trim(_TextPN_8.Text), "'") <> 0 Then _TextPN_8.Text = Replace(Trim(_TextPN_8.Text), "'", "''")
+        If InStr(Trim(_TextPN_9.Text), "'") <> 0 Then _TextPN_9.Text = Replace(Trim(_TextPN_9.Text), "'", "''")
+        If InStr(Trim(_TextPN_10.Text), "'") <> 0 Then _TextPN_10.Text = Replace(Trim(_TextPN_10.Text), "'", "''")
+        If InStr(Trim(_TextPN_11.Text), "'") <> 0 Then _TextPN_11.Text = Replace(Trim(_TextPN_11.Text), "'", "''")
+        If InStr(Trim(_TextPN_12.Text), "'") <> 0 Then _TextPN_12.Text = Replace(Trim(_TextPN_12.Text), "'", "''")
+        If InStr(Trim(_TextPN_13.Text), "'") <> 0 Then _TextPN_13.Text = Replace(Trim(_TextPN_13.Text), "'", "''")
+        If InStr(Trim(_TextPN_14.Text), "'") <> 0 Then _TextPN_14.Text = Replace(Trim(_TextPN_14.Text), "'", "''")
+        If InStr(Trim(_TextPN_15.Text), "'") <> 0 Then _TextPN_15.Text = Replace(Trim(_TextPN_15.Text), "'", "''")
+        If InStr(Trim(_TextPN_16.Text), "'") <> 0 Then _TextPN_16.Text = Replace(Trim(_TextPN_16.Text), "'", "''")
+        If InStr(Trim(_TextPN_17.Text), "'") <> 0 Then _TextPN_17.Text = Replace(Trim(_TextPN_17.Text), "'", "''")
+        If InStr(Trim(_TextPN_18.Text), "'") <> 0 Then _TextPN_18.Text = Replace(Trim(_TextPN_18.Text), "'", "''")
+        If InStr(Trim(_TextPN_19.Text), "'") <> 0 Then _TextPN_19.Text = Replace(Trim(_TextPN_19.Text), "'", "''")
+        If InStr(Trim(_TextPN_20.Text), "'") <> 0 Then _TextPN_20.Text = Replace(Trim(_TextPN_20.Text), "'", "''")
+        If InStr(Trim(_TextPN_21.Text), "'") <> 0 Then _TextPN_21.Text = Replace(Trim(_TextPN_21.Text), "'", "''")
+        If InStr(Trim(_TextPN_22.Text), "'") <> 0 Then _TextPN_22.Text = Replace(Trim(_TextPN_22.Text), "'", "''")
+        If InStr(Trim(_TextPN_23.Text), "'") <> 0 Then _TextPN_23.Text = Replace(Trim(_TextPN_23.Text), "'", "''")
+        If InStr(Trim(_TextPN_24.Text), "'") <> 0 Then _TextPN_24.Text = Replace(Trim(_TextPN_24.Text), "'", "''")
+        If InStr(Trim(_TextPN_25.Text), "'") <> 0 Then _TextPN_25.Text = Replace(Trim(_TextPN_25.Text), "'", "''")
+        If InStr(Trim(_TextPN_26.Text), "'") <> 0 Then _TextPN_26.Text = Replace(Trim(_TextPN_26.Text), "'", "''")
+        If InStr(Trim(_TextPN_27.Text), "'") <> 0 Then _TextPN_27.Text = Replace(Trim(_TextPN_27.Text), "'", "''")
+        If InStr(Trim(_TextPN_28.Text), "'") <> 0 Then _TextPN_28.Text = Replace(Trim(_TextPN_28.Text), "'", "''")
+        If InStr(Trim(_TextPN_29.Text), "'") <> 0 Then _TextPN_29.Text = Replace(Trim(_TextPN_29.Text), "'", "''")
+        If InStr(Trim(_TextPN_30.Text), "'") <> 0 Then _TextPN_30.Text = Replace(Trim(_TextPN_30.Text), "'", "''")
+        If InStr(Trim(_TextPN_31.Text), "'") <> 0 Then _TextPN_31.Text = Replace(Trim(_TextPN_31.Text), "'", "''")
+        If InStr(Trim(_TextPN_32.Text), "'") <> 0 Then _TextPN_32.Text = Replace(Trim(_TextPN_32.Text), "'", "''")
+        If InStr(Trim(_TextPN_33.Text), "'") <> 0 Then _TextPN_33.Text = Replace(Trim(_TextPN_33.Text), "'", "''")
 
         ' Channel 1 stays open across the escaping block and is closed only here, after all 32
         ' lines are written.
@@ -199,16 +199,16 @@ Partial Public Class Translation
         ' A non-English language stores the escaped translations. Blank or English stores the
         ' default captions from the labels.
         If GroupList.Text <> "" And GroupList.Text <> "English" Then
-            SQLS = "INSERT INTO Report (PrintedDate, LastModified, ReportDescription, Total, Computerr, Documentr, Printerr, Plotter, SquareFeet, Client, Userr, Submitted, Dater, Pagesr, Duplexr, Colorr, Savings, Costr, Groupr, PaperWidthr, PaperLengthr, PaperSizer, SumofTotalPages, SumofTotalSquareFeet, byr, Graph, PrintedJobsCostTopFive, PrintedJobsCostSummary, PrintedJobsCostDetail, DeletedJobsSavingsSummary, DeletedJobsSavingsDetail, Customized) Values ('" & Trim(TextPN_2.Text) & "', '" & Trim(TextPN_3.Text) & "', '" & Trim(TextPN_4.Text) & "', '" & Trim(TextPN_5.Text) & "', '" & Trim(TextPN_6.Text) & "', '" & Trim(TextPN_7.Text) _
-                      & "', '" & Trim(TextPN_8.Text) & "', '" & Trim(TextPN_9.Text) & "', '" & Trim(TextPN_10.Text) & "', '" & Trim(TextPN_11.Text) & "', '" & Trim(TextPN_12.Text) & "', '" & Trim(TextPN_13.Text) & "', '" & Trim(TextPN_14.Text) & "', '" & Trim(TextPN_15.Text) & "', '" & Trim(TextPN_16.Text) _
-                      & "', '" & Trim(TextPN_17.Text) & "', '" & Trim(TextPN_18.Text) & "', '" & Trim(TextPN_19.Text) & "', '" & Trim(TextPN_20.Text) & "', '" & Trim(TextPN_21.Text) & "', '" & Trim(TextPN_22.Text) & "', '" & Trim(TextPN_23.Text) & "', '" & Trim(TextPN_24.Text) & "', '" & Trim(TextPN_25.Text) _
-                      & "', '" & Trim(TextPN_26.Text) & "', '" & Trim(TextPN_27.Text) & "', '" & Trim(TextPN_28.Text) & "', '" & Trim(TextPN_29.Text) & "', '" & Trim(TextPN_30.Text) & "', '" & Trim(TextPN_31.Text) & "', '" & Trim(TextPN_32.Text) & "', '" & Trim(TextPN_33.Text) & "')"
+            SQLS = "INSERT INTO Report (PrintedDate, LastModified, ReportDescription, Total, Computerr, Documentr, Printerr, Plotter, SquareFeet, Client, Userr, Submitted, Dater, Pagesr, Duplexr, Colorr, Savings, Costr, Groupr, PaperWidthr, PaperLengthr, PaperSizer, SumofTotalPages, SumofTotalSquareFeet, byr, Graph, PrintedJobsCostTopFive, PrintedJobsCostSummary, PrintedJobsCostDetail, DeletedJobsSavingsSummary, DeletedJobsSavingsDetail, Customized) Values ('" & Trim(_TextPN_2.Text) & "', '" & Trim(_TextPN_3.Text) & "', '" & Trim(_TextPN_4.Text) & "', '" & Trim(_TextPN_5.Text) & "', '" & Trim(_TextPN_6.Text) & "', '" & Trim(_TextPN_7.Text) _
+                      & "', '" & Trim(_TextPN_8.Text) & "', '" & Trim(_TextPN_9.Text) & "', '" & Trim(_TextPN_10.Text) & "', '" & Trim(_TextPN_11.Text) & "', '" & Trim(_TextPN_12.Text) & "', '" & Trim(_TextPN_13.Text) & "', '" & Trim(_TextPN_14.Text) & "', '" & Trim(_TextPN_15.Text) & "', '" & Trim(_TextPN_16.Text) _
+                      & "', '" & Trim(_TextPN_17.Text) & "', '" & Trim(_TextPN_18.Text) & "', '" & Trim(_TextPN_19.Text) & "', '" & Trim(_TextPN_20.Text) & "', '" & Trim(_TextPN_21.Text) & "', '" & Trim(_TextPN_22.Text) & "', '" & Trim(_TextPN_23.Text) & "', '" & Trim(_TextPN_24.Text) & "', '" & Trim(_TextPN_25.Text) _
+                      & "', '" & Trim(_TextPN_26.Text) & "', '" & Trim(_TextPN_27.Text) & "', '" & Trim(_TextPN_28.Text) & "', '" & Trim(_TextPN_29.Text) & "', '" & Trim(_TextPN_30.Text) & "', '" & Trim(_TextPN_31.Text) & "', '" & Trim(_TextPN_32.Text) & "', '" & Trim(_TextPN_33.Text) & "')"
         Else
             'english
-            SQLS = "INSERT INTO Report (PrintedDate, LastModified, ReportDescription, Total, Computerr, Documentr, Printerr, Plotter, SquareFeet, Client, Userr, Submitted, Dater, Pagesr, Duplexr, Colorr, Savings, Costr, Groupr, PaperWidthr, PaperLengthr, PaperSizer, SumofTotalPages, SumofTotalSquareFeet, byr, Graph, PrintedJobsCostTopFive, PrintedJobsCostSummary, PrintedJobsCostDetail, DeletedJobsSavingsSummary, DeletedJobsSavingsDetail, Customized) Values ('" & Trim(LabelPS_2.Text) & "', '" & Trim(LabelPS_3.Text) & "', '" & Trim(LabelPS_4.Text) & "', '" & Trim(LabelPS_5.Text) & "', '" & Trim(LabelPS_6.Text) & "', '" & Trim(LabelPS_7.Text) _
-                      & "', '" & Trim(LabelPS_8.Text) & "', '" & Trim(LabelPS_9.Text) & "', '" & Trim(LabelPS_10.Text) & "', '" & Trim(LabelPS_11.Text) & "', '" & Trim(LabelPS_12.Text) & "', '" & Trim(LabelPS_13.Text) & "', '" & Trim(LabelPS_14.Text) & "', '" & Trim(LabelPS_15.Text) & "', '" & Trim(LabelPS_16.Text) _
-                      & "', '" & Trim(LabelPS_17.Text) & "', '" & Trim(LabelPS_18.Text) & "', '" & Trim(LabelPS_19.Text) & "', '" & Trim(LabelPS_20.Text) & "', '" & Trim(LabelPS_21.Text) & "', '" & Trim(LabelPS_22.Text) & "', '" & Trim(LabelPS_23.Text) & "', '" & Trim(LabelPS_24.Text) & "', '" & Trim(LabelPS_25.Text) _
-                      & "', '" & Trim(LabelPS_26.Text) & "', '" & Trim(LabelPS_27.Text) & "', '" & Trim(LabelPS_28.Text) & "', '" & Trim(LabelPS_29.Text) & "', '" & Trim(LabelPS_30.Text) & "', '" & Trim(LabelPS_31.Text) & "', '" & Trim(LabelPS_32.Text) & "', '" & Trim(LabelPS_33.Text) & "')"
+            SQLS = "INSERT INTO Report (PrintedDate, LastModified, ReportDescription, Total, Computerr, Documentr, Printerr, Plotter, SquareFeet, Client, Userr, Submitted, Dater, Pagesr, Duplexr, Colorr, Savings, Costr, Groupr, PaperWidthr, PaperLengthr, PaperSizer, SumofTotalPages, SumofTotalSquareFeet, byr, Graph, PrintedJobsCostTopFive, PrintedJobsCostSummary, PrintedJobsCostDetail, DeletedJobsSavingsSummary, DeletedJobsSavingsDetail, Customized) Values ('" & Trim(_LabelPS_2.Text) & "', '" & Trim(_LabelPS_3.Text) & "', '" & Trim(_LabelPS_4.Text) & "', '" & Trim(_LabelPS_5.Text) & "', '" & Trim(_LabelPS_6.Text) & "', '" & Trim(_LabelPS_7.Text) _
+                      & "', '" & Trim(_LabelPS_8.Text) & "', '" & Trim(_LabelPS_9.Text) & "', '" & Trim(_LabelPS_10.Text) & "', '" & Trim(_LabelPS_11.Text) & "', '" & Trim(_LabelPS_12.Text) & "', '" & Trim(_LabelPS_13.Text) & "', '" & Trim(_LabelPS_14.Text) & "', '" & Trim(_LabelPS_15.Text) & "', '" & Trim(_LabelPS_16.Text) _
+                      & "', '" & Trim(_LabelPS_17.Text) & "', '" & Trim(_LabelPS_18.Text) & "', '" & Trim(_LabelPS_19.Text) & "', '" & Trim(_LabelPS_20.Text) & "', '" & Trim(_LabelPS_21.Text) & "', '" & Trim(_LabelPS_22.Text) & "', '" & Trim(_LabelPS_23.Text) & "', '" & Trim(_LabelPS_24.Text) & "', '" & Trim(_LabelPS_25.Text) _
+                      & "', '" & Trim(_LabelPS_26.Text) & "', '" & Trim(_LabelPS_27.Text) & "', '" & Trim(_LabelPS_28.Text) & "', '" & Trim(_LabelPS_29.Text) & "', '" & Trim(_LabelPS_30.Text) & "', '" & Trim(_LabelPS_31.Text) & "', '" & Trim(_LabelPS_32.Text) & "', '" & Trim(_LabelPS_33.Text) & "')"
         End If
 
         ' This runs with the same Command object that issued the DELETE, so the insert goes
