@@ -40,6 +40,7 @@ Public Class MainWindowTests
         Dim form As Form1 = Start()
         IO.File.Copy(AppPath & "printSaver_Sample.mdb", "chosen.mdb")
         Execute("chosen.mdb", "DELETE FROM Deposit")
+        form.OpenFileDialog1.InitialDirectory = Run
         form.OpenFileDialog1.FileName = "chosen.mdb"
 
         Answer(Sub() form.SelectDB.PerformClick(), Sub(dialog) dialog.AcceptButton.PerformClick())

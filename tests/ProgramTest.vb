@@ -96,6 +96,13 @@ Public MustInherit Class ProgramTest
         Return form.Controls("crystalReportViewer").Text
     End Function
 
+    ''' <summary>
+    ''' The title in a shipped report file, such as "s8" for Report\s8.rpt.
+    ''' </summary>
+    Protected Shared Function Title(ByVal report As String) As String
+        Return IO.File.ReadAllLines(AppPath & "Report\" & report & ".rpt")(0).Substring("Title: ".Length)
+    End Function
+
     Protected Shared Function Rows(ByVal database As String, ByVal sql As String) As List(Of String)
         Dim values As New List(Of String)
         Using connection As New SqliteConnection("Data Source=" & database & ";FailIfMissing=True")
