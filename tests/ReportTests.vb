@@ -12,6 +12,18 @@ Public Class ReportTests
         Return text
     End Function
 
+    ''' <summary>
+    ''' Clicks Export and returns the message that it shows.
+    ''' </summary>
+    Private Shared Function Export(ByVal form As Form1) As String
+        Dim message As String = Nothing
+        Answer(Sub() form.Button1.PerformClick(), Sub(box)
+                                                      message = MessageText(box)
+                                                      box.Close()
+                                                  End Sub)
+        Return message
+    End Function
+
     <Fact>
     Public Sub PickingAReportInLocalModeShowsItsFile()
         Dim form As Form1 = Start()
@@ -57,30 +69,19 @@ Public Class ReportTests
     Public Sub ExportWritesEachFormatUnderExported()
         Dim form As Form1 = Start()
         Dim exported As String = Application.StartupPath & "\Exported\"
-        Dim targets() As String = {"RichTextFormat.rtf", "PortableDoc.pdf", "Word.doc", "Excel.xls", "Report.rpt", "Html32Folder", "Html40Folder"}
+        Dim targets() As String = {"RichTextFormat.rtf", "PortableDoc.pdf", "Word.doc", "Excel.xls", "Report.rpt", "Html32Folder/HTML32.html", "Html40Folder/HTML40.html"}
         Dim formats() As String = {"RichText", "PortableDocFormat", "WordForWindows", "Excel", "CrystalReport", "HTML32", "HTML40"}
-        Dim message As String = Nothing
         For i As Integer = 0 To 6
             Dim target As String = exported & targets(i)
-            If i < 5 Then IO.File.Delete(target) Else If Directory.Exists(target) Then Directory.Delete(target, True)
+            If IO.File.Exists(target) Then IO.File.Delete(target)
             form.ComboBox1.SelectedIndex = i
 
-            Answer(Sub() form.Button1.PerformClick(), Sub(box)
-                                                          message = MessageText(box)
-                                                          box.Close()
-                                                      End Sub)
-
-            Assert.Equal("Report exported successfully.", message)
-            If i >= 5 Then target = Path.Combine(target, "HTML" & targets(i).Substring(4, 2) & ".html")
+            Assert.Equal("Report exported successfully.", Export(form))
             Assert.Contains("Format: " & formats(i), IO.File.ReadAllText(target))
         Next
 
         form.ComboBox1.Text = "Plain text (TXT)"
-        Answer(Sub() form.Button1.PerformClick(), Sub(box)
-                                                      message = MessageText(box)
-                                                      box.Close()
-                                                  End Sub)
 
-        Assert.NotEqual("Report exported successfully.", message)
+        Assert.NotEqual("Report exported successfully.", Export(form))
     End Sub
 End Class
