@@ -10,8 +10,9 @@ Partial Public Class Form1
     ''' Returns 0 for an empty list. A 1x1 bitmap only supplies a Graphics object to measure with.
     ''' </summary>
     Private Function GetLongestItemWidth(ByVal combo As ComboBox) As Integer
+        Dim bmp As New Bitmap(1, 1)
         Dim g As Graphics = Graphics.FromImage( _
-              New Bitmap(1, 1))
+              bmp)
         Dim wid As Integer
         Dim max_wid As Integer = 0
         Dim txt As String
@@ -21,6 +22,8 @@ Partial Public Class Form1
             wid = CInt(sz.Width)
             If wid > max_wid Then max_wid = wid
         Next txt
+        g.Dispose()
+        bmp.Dispose()
         GetLongestItemWidth = max_wid
     End Function
 

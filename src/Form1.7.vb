@@ -140,8 +140,8 @@ Partial Public Class Form1
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
-        ' Any error from here on is ignored and execution continues at the next statement, so a
-        ' short or malformed request line does not stop the tick.
+        ' Any error from here on is ignored and execution continues at the next statement; only a
+        ' request line that cannot be read is shown.
         On Error Resume Next
 
         Dim fso, f1, f, a, r
@@ -160,6 +160,7 @@ Partial Public Class Form1
                 ' The request line reads start date|end date|comma list of report numbers|value
                 ' for TextBox4. A list of "3,5" exports the third and fifth entries of
                 ' SelectReport.
+                Err.Clear()
                 Dim Info() As String = Split(a.ReadLine, "|")
 
                 a.Close()
@@ -169,7 +170,12 @@ Partial Public Class Form1
                 DateTimePicker2.Value = CDate(Info(1))
                 Dim SelList() As String = Split(Info(2), ",")
                 TextBox4.Text = Trim(Info(3))
-
+                ' A line with too few fields or a date that does not parse exports nothing: the
+                ' error is shown, then the request is removed as after a run.
+                If Err.Number <> 0 Then
+                    MsgBox("The report request could not be read: " & Err.Description)
+                    ReDim SelList(-1)
+                End If
 
                 If UBound(SelList) >= 0 Then
 

@@ -390,13 +390,13 @@ Partial Public Class Form1
             End Select
 
             Try
-                ' Export errors are swallowed, so a failed export leaves no file and no message.
                 objCrystalReportDocument.Export()
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         End If
 
+        Return Not Failed
     End Function
 
 End Class

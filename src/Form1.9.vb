@@ -48,7 +48,7 @@ Partial Public Class Form1
             crExportOptions = crReportDocument.ExportOptions
 
             ' TextBox4.Text must match one of these labels exactly. Any other value sets no
-            ' destination or format here before Export is called.
+            ' destination or format here, so Export fails and its message is shown.
             Select Case TextBox4.Text
 
                 Case ".rtf"
@@ -134,6 +134,7 @@ Partial Public Class Form1
             Try
                 crReportDocument.Export()
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
 
         End If
@@ -281,6 +282,7 @@ Partial Public Class Form1
         ' Set the report source for the report viewer. 
         crystalReportViewer.ReportSource = objCrystalReportDocument
 
+        Return Not bErrorOccurred
     End Function
 
     ''' <summary>

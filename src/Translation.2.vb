@@ -212,7 +212,7 @@ Partial Public Class Translation
         Dim x As Object
         Dim st As String
         x = New Object
-        ' Any failing statement, such as a read error, is skipped and the handler carries on.
+        ' Any other failing statement, such as a read error, is skipped and the handler carries on.
         On Error Resume Next
         x = CreateObject("Scripting.FileSystemObject")
         If x.FileExists(App_Path() & "Config\" & GroupList.Text) Then
@@ -220,6 +220,8 @@ Partial Public Class Translation
                 ' An empty caption file leaves the boxes unchanged rather than clearing them.
                 If FileLen(App_Path() & "Config\" & GroupList.Text) <> Nothing Then
                     FileOpen(1, App_Path() & "Config\" & GroupList.Text, OpenMode.Input)
+                    ' A file that cannot be opened, e.g. one locked by another program, is not read.
+                    If Err.Number <> 0 Then Exit Sub
                     st = ""
                     Do While Not (EOF(1))
                         st = LineInput(1)
@@ -237,6 +239,7 @@ Partial Public Class Translation
             If x.FileExists(App_Path & "Config\Report\" & GroupList.Text & ".txt") Then
                 If FileLen(App_Path & "Config\Report\" & GroupList.Text & ".txt") <> Nothing Then
                     FileOpen(1, App_Path() & "Config\Report\" & GroupList.Text & ".txt", OpenMode.Input)
+                    If Err.Number <> 0 Then Exit Sub
                     st = ""
                     Do While Not (EOF(1))
                         st = LineInput(1)

@@ -16,10 +16,8 @@ Partial Public Class Translation
         Dim SQLS As String
         Dim rp As String
 
-        ' With this in effect a failing step does not stop the routine. Later file writes, SQL
-        ' commands and the final Me.Close still run, so the form closes whether or not the saves
-        ' succeeded.
-        On Error Resume Next
+        ' A failing step stops the routine at SaveFailed, which shows the error and closes the form.
+        On Error GoTo SaveFailed
 
         Me.Cursor = Cursors.WaitCursor
 
@@ -58,6 +56,7 @@ Partial Public Class Translation
             ConnS = ConnS & "C:\Temp\report.mdb"
             Conn.ConnectionString = ConnS
             Conn.Open()
+            Conn.BeginTrans()
 
             ' Clearing the table before each insert keeps Report at a single row of captions.
             SQLS = "DELETE * FROM Report"
@@ -79,6 +78,7 @@ Partial Public Class Translation
                 .ActiveConnection = Conn
                 .Execute()
             End With
+            Conn.CommitTrans()
             Com = Nothing
             Conn.Close()
             Conn.ConnectionString = Nothing
@@ -188,6 +188,7 @@ Partial Public Class Translation
         ConnS = ConnS & "C:\Temp\report.mdb"
         Conn.ConnectionString = ConnS
         Conn.Open()
+        Conn.BeginTrans()
 
         SQLS = "DELETE * FROM Report"
         With Com
@@ -218,6 +219,7 @@ Partial Public Class Translation
             .ActiveConnection = Conn
             .Execute()
         End With
+        Conn.CommitTrans()
         ' Releases the command and connection before the form closes, so the database file is not
         ' held open.
         Com = Nothing
@@ -225,6 +227,13 @@ Partial Public Class Translation
         Conn.ConnectionString = Nothing
         Conn = Nothing
         Me.Cursor = Cursors.Default
+        Me.Close()
+        Exit Sub
+SaveFailed:
+        ' The DELETE and the INSERT are one transaction, so a failed save keeps the Report row.
+        If Conn.State = 1 Then Conn.RollbackTrans() : Conn.Close()
+        Me.Cursor = Cursors.Default
+        MsgBox(Err.Description)
         Me.Close()
     End Sub
 

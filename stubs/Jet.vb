@@ -12,6 +12,7 @@ Namespace Global.ADODB
 
     Public Class Connection
         Friend Database As SqliteConnection
+        Private transaction As SqliteTransaction
         Public Property ConnectionString As String
 
         Public Sub Open()
@@ -21,6 +22,27 @@ Namespace Global.ADODB
         Public Sub Close()
             Database.Close()
             Database = Nothing
+        End Sub
+
+        ''' <summary>
+        ''' 1 (adStateOpen) while open, else 0 (adStateClosed).
+        ''' </summary>
+        Public ReadOnly Property State As Integer
+            Get
+                Return If(Database Is Nothing, 0, 1)
+            End Get
+        End Property
+
+        Public Sub BeginTrans()
+            transaction = Database.BeginTransaction()
+        End Sub
+
+        Public Sub CommitTrans()
+            transaction.Commit()
+        End Sub
+
+        Public Sub RollbackTrans()
+            transaction.Rollback()
         End Sub
     End Class
 

@@ -23,7 +23,7 @@ Public Class SettingsTests
     Public Sub PickingALanguageFillsTheCaptionsFromItsFile()
         IO.File.WriteAllText(AppPath & "Config\German", "Druckdatum|Zuletzt geaendert" & vbCrLf)
         IO.File.WriteAllText(AppPath & "Config\Report\Spanish.txt", "Fecha de impresion|Ultima modificacion" & vbCrLf)
-        Dim german, spanish, italian As String
+        Dim german, spanish, italian, locked As String
 
         OpenSettings(Start(), Sub(settings)
                                   settings.GroupList.SelectedItem = "German"
@@ -32,12 +32,17 @@ Public Class SettingsTests
                                   spanish = settings._TextPN_2.Text & "|" & settings._TextPN_3.Text
                                   settings.GroupList.SelectedItem = "Italian"
                                   italian = settings._TextPN_2.Text & "|" & settings._TextPN_3.Text
+                                  Using lock As New FileStream(AppPath & "Config\German", FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+                                      settings.GroupList.SelectedItem = "German"
+                                  End Using
+                                  locked = settings._TextPN_2.Text & "|" & settings._TextPN_3.Text
                                   settings.Cancel.PerformClick()
                               End Sub)
 
         Assert.Equal("Druckdatum|Zuletzt geaendert", german)
         Assert.Equal("Fecha de impresion|Ultima modificacion", spanish)
         Assert.Equal("|", italian)
+        Assert.Equal("|", locked)
     End Sub
 
     <Fact>
@@ -69,6 +74,19 @@ Public Class SettingsTests
                                   settings.Cancel.PerformClick()
                               End Sub)
         Assert.Equal("dbhost", server)
+
+        ' Jet takes at most 255 characters in a text field.
+        Execute(ReportCopy, "CREATE TRIGGER FieldSize BEFORE INSERT ON Report WHEN length(NEW.PrintedDate) > 255 BEGIN SELECT RAISE(ABORT, 'The field is too small.'); END")
+        Dim message As String = Nothing
+        OpenSettings(form, Sub(settings)
+                               settings._TextPN_2.Text = New String("x"c, 256)
+                               Answer(Sub() settings.Save.PerformClick(), Sub(box)
+                                                                              message = MessageText(box)
+                                                                              box.Close()
+                                                                          End Sub)
+                           End Sub)
+        Assert.Contains("The field is too small.", message)
+        Assert.Equal({"Date d'impression"}, Rows(ReportCopy, "SELECT PrintedDate FROM Report"))
     End Sub
 
     <Fact>
