@@ -9,13 +9,13 @@ Public Class UnattendedRunTests
     Private Const Stamp As String = "01052026_06302026"
     Private Const TrackerKey As String = "SOFTWARE\CYTEZA Print Job Tracker"
     Private Const Local As String = "1||||PrintSaver|SQL Server Authentication"
+    Private ReadOnly tracker As String = Path.Combine(Run, "tracker") & "/"
 
     ''' <summary>
     ''' Writes the request line into the tracker's folder that the registry names and runs the
     ''' program; True when it ends within the time given, else it is stopped.
     ''' </summary>
     Private Function RunRequest(ByVal sqlSetting As String, ByVal request As String, ByVal wait As Integer) As Boolean
-        Dim tracker As String = Path.Combine(Run, "tracker") & "/"
         Directory.CreateDirectory(tracker)
         IO.File.Copy(AppPath & "printSaver_Sample.mdb", tracker & "printSaver.mdb", True)
         IO.File.WriteAllText(tracker & "config\reportdir", Path.Combine(Run, "out") & vbCrLf)
@@ -42,7 +42,6 @@ Public Class UnattendedRunTests
     ''' </summary>
     Private Function RunRequest(ByVal sqlSetting As String) As String
         Assert.True(RunRequest(sqlSetting, "01/05/2026|06/30/2026|4,9|.pdf", 60000), "The program did not end.")
-        Dim tracker As String = Path.Combine(Run, "tracker") & "/"
         Assert.False(IO.File.Exists(tracker & "config\autoreport") OrElse IO.File.Exists(tracker & "config\autoreport1"))
         Assert.True(IO.File.Exists("C:\czdata\reportr"))
         Return Path.Combine(Run, "out") & "\" & Stamp & "\"
@@ -78,7 +77,7 @@ Public Class UnattendedRunTests
     <Fact>
     Public Sub UnreadableRequestOrFailedExportWaitsOnItsMessageAndExportsNothing()
         Assert.False(RunRequest(Local, "13/45/2026|06/30/2026|4|.pdf", 6000), "A date that does not parse was not shown.")
-        IO.File.Delete(Path.Combine(Run, "tracker") & "/config\autoreport1")
+        IO.File.Delete(tracker & "config\autoreport1")
         Assert.False(RunRequest(Local, "01/05/2026|06/30/2026|4|.xyz", 6000), "A failed export was not shown.")
         Assert.Empty(Directory.GetFiles(Run).Where(Function(f) f.Contains("out\")))
     End Sub
