@@ -181,6 +181,7 @@ Partial Public Class Form1
         'Does it exist?
         If reg IsNot Nothing Then
             RegValue = reg.GetValue(ValueName)
+            reg.Close()
         End If
     End Function
 
