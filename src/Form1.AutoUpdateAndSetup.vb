@@ -34,7 +34,6 @@ Partial Public Class Form1
         ' copy, open or SQL step does not stop the later locale changes or updates.
         On Error Resume Next
 
-        Const LOCALE_SSHORTDATE As Int32 = &H1F
         Const WM_WININICHANGE As Int32 = &H1A
 
         Dim strString As String
@@ -288,7 +287,7 @@ Partial Public Class Form1
         ' without a trailing backslash.
         If fso.FileExists(TextBox3.Text + "config\reportdir") Then
             Dim reportDir As Object
-            reportDir = fso.OpenTextFile(TextBox3.Text + "config\reportdir", 1, False)
+            reportDir = fso.OpenTextFile(TextBox3.Text + "config\reportdir", ForReading, False)
             Dim reportRoot As String = reportDir.ReadLine
             reportDir.close()
 

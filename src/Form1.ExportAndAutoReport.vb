@@ -155,7 +155,7 @@ Partial Public Class Form1
             fso.MoveFile(TextBox3.Text & "config\autoreport", TextBox3.Text & "config\autoreport1")
 
             If fso.FileExists(TextBox3.Text & "config\autoreport1") Then
-                a = fso.OpenTextFile(TextBox3.Text & "config\autoreport1", 1, 0)
+                a = fso.OpenTextFile(TextBox3.Text & "config\autoreport1", ForReading, 0)
 
                 ' The request line reads start date|end date|comma list of report numbers|value
                 ' for TextBox4. A list of "3,5" exports the third and fifth entries of

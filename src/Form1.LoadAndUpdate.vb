@@ -72,16 +72,16 @@ Partial Public Class Form1
         Dim lCID As Int32
         lCID = GetSystemDefaultLCID()
         'get the lenght of the returned string 
-        Chars = GetLocaleInfo(lCID, &H1F, range, Len(range))
+        Chars = GetLocaleInfo(lCID, LOCALE_SSHORTDATE, range, Len(range))
         If Chars Then
             'resize the string buffer and retrieve the information 
             range = Space(Chars)
-            Chars = GetLocaleInfo(lCID, &H1F, range, Len(range))
+            Chars = GetLocaleInfo(lCID, LOCALE_SSHORTDATE, range, Len(range))
         End If
         ' The count includes the terminating null character, so one less character is kept.
         TextBox1.Text = Strings.Left(range, Chars - 1)
 
-        TextBox3.Text = RegValue(&H80000002, "SOFTWARE\CYTEZA Print Job Tracker", "Location")
+        TextBox3.Text = RegValue(Microsoft.Win32.RegistryHive.LocalMachine, "SOFTWARE\CYTEZA Print Job Tracker", "Location")
 
         FSO = CreateObject("Scripting.FileSystemObject")
         If Not FSO.FolderExists("C:\Temp") Then FSO.CreateFolder ("C:\Temp")
@@ -248,12 +248,12 @@ Partial Public Class Form1
             Dim lCID As Int32
             lCID = GetSystemDefaultLCID()
             'get the lenght of the returned string 
-            Chars = GetLocaleInfo(lCID, &H1F, range, Len(range))
+            Chars = GetLocaleInfo(lCID, LOCALE_SSHORTDATE, range, Len(range))
 
             ' The system locale entry is switched to month-first while Jet parses and formats the
             ' text dates. The original value is kept in TextBox1 and written back after the last
             ' update.
-            iResult = SetLocaleInfo(lCID, &H1F, "MM/dd/yyyy")
+            iResult = SetLocaleInfo(lCID, LOCALE_SSHORTDATE, "MM/dd/yyyy")
             If iResult = False Then
 
             End If
@@ -331,7 +331,7 @@ Partial Public Class Form1
             DBC2 = Nothing
 
             ' Whatever TextBox1 holds at this point becomes the system setting again.
-            iResult = SetLocaleInfo(lCID, &H1F, TextBox1.Text)
+            iResult = SetLocaleInfo(lCID, LOCALE_SSHORTDATE, TextBox1.Text)
             If iResult = False Then
 
             End If

@@ -20,7 +20,7 @@ Partial Public Class Form1
         ' Nothing is exported unless this file exists. TextBox3.Text is joined with no separator,
         ' so it must end in a backslash.
         If fso.FileExists(TextBox3.Text + "config\reportdir") Then
-            autorun = fso.OpenTextFile(TextBox3.Text + "config\reportdir", 1, 0)
+            autorun = fso.OpenTextFile(TextBox3.Text + "config\reportdir", ForReading, 0)
             ' Only the first line of the file is used as the output root. A trailing backslash on
             ' it would double the separator in the paths built below.
             previousReportPath = autorun.ReadLine
