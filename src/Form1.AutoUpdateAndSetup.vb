@@ -221,12 +221,10 @@ Partial Public Class Form1
         Dim param1 As String = Format(DateTimePicker1.Value, "MM/dd/yyyy")
         Dim param2 As String = Format(DateTimePicker2.Value, "MM/dd/yyyy")
         Dim paramField1 As ParameterFieldDefinition
-        Dim paramFields1 As ParameterFieldDefinitions
-        paramFields1 = ParameterFields
         ' Load Parameters with values
         Dim parameterValue1 As CrystalDecisions.Shared.ParameterValues
         Dim discreteVal1 As CrystalDecisions.Shared.ParameterDiscreteValue
-        paramField1 = paramFields1.Item("DateFrom")
+        paramField1 = ParameterFields.Item("DateFrom")
         parameterValue1 = paramField1.CurrentValues
         discreteVal1 = New CrystalDecisions.Shared.ParameterDiscreteValue
         discreteVal1.Value = param1
@@ -234,12 +232,10 @@ Partial Public Class Form1
         paramField1.ApplyCurrentValues(parameterValue1)
 
         Dim paramField2 As ParameterFieldDefinition
-        Dim paramFields2 As ParameterFieldDefinitions
-        paramFields2 = ParameterFields
         ' Load Parameters with values
         Dim parameterValue2 As CrystalDecisions.Shared.ParameterValues
         Dim discreteVal2 As CrystalDecisions.Shared.ParameterDiscreteValue
-        paramField2 = paramFields2.Item("DateTo")
+        paramField2 = ParameterFields.Item("DateTo")
         parameterValue2 = paramField2.CurrentValues
         discreteVal2 = New CrystalDecisions.Shared.ParameterDiscreteValue
         discreteVal2.Value = param2
@@ -262,12 +258,10 @@ Partial Public Class Form1
             Then
 
             Dim paramField2a As ParameterFieldDefinition
-            Dim paramFields2a As ParameterFieldDefinitions
-            paramFields2a = ParameterFields
             ' Load Parameters with values
             Dim parameterValue2a As CrystalDecisions.Shared.ParameterValues
             Dim discreteVal2a As CrystalDecisions.Shared.ParameterDiscreteValue
-            paramField2a = paramFields2a.Item("DateFormat")
+            paramField2a = ParameterFields.Item("DateFormat")
             parameterValue2a = paramField2a.CurrentValues
             discreteVal2a = New CrystalDecisions.Shared.ParameterDiscreteValue
             ' Only the first letter of the chosen format is sent, in lower case. "dd/MM/yyyy"
@@ -298,8 +292,7 @@ Partial Public Class Form1
             Dim rootPath As String
             ' CreateFolder makes only the last level, so reportRoot must already exist.
             If Not fso.FolderExists(reportRoot + "\" + directoryName) Then
-                Dim myDir As Object
-                myDir = fso.CreateFolder(reportRoot + "\" + directoryName)
+                fso.CreateFolder(reportRoot + "\" + directoryName)
             End If
 
             rootPath = reportRoot + "\" + directoryName + "\"
@@ -311,8 +304,7 @@ Partial Public Class Form1
 
             ' The value must match one of the cases exactly. Any other value leaves the document's
             ' existing export options in place.
-            Dim FileType As String = TextBox4.Text ' File Type to export to
-            Select Case FileType
+            Select Case TextBox4.Text ' File Type to export to
                 Case ".rtf"
                     '.rtf 
                     crDiskFileDestinationOptions.DiskFileName = rootPath & TextBox6.Text & "_" & directoryName & ".rtf" '***CHANGE HERE FOR FILE TYPE

@@ -131,7 +131,7 @@ Partial Public Class Form1
             reportDocument.Export()
             MsgBox("Report exported successfully.")
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
 
         reportDocument = Nothing

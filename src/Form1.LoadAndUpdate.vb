@@ -135,9 +135,7 @@ Partial Public Class Form1
 
     End Sub
     Public Function App_Path() As String
-        Dim rtrnPath As String
-        rtrnPath = AppDomain.CurrentDomain.BaseDirectory
-        App_Path = rtrnPath
+        Return AppDomain.CurrentDomain.BaseDirectory
     End Function
     ''' <summary>
     ''' Returns Nothing when the key or the value is absent.
@@ -231,7 +229,6 @@ Partial Public Class Form1
         If translate.AccessSel.Checked = True Then
             Dim FSO As Object
             Dim myFile As Object
-            Dim temp As String
             Cursor = Cursors.WaitCursor
             FSO = CreateObject("Scripting.FileSystemObject")
             ' Without the full copy, nothing is filtered and the report period is left unchanged.
@@ -254,9 +251,6 @@ Partial Public Class Form1
             ' text dates. The original value is kept in TextBox1 and written back after the last
             ' update.
             iResult = SetLocaleInfo(lCID, LOCALE_SSHORTDATE, "MM/dd/yyyy")
-            If iResult = False Then
-
-            End If
 
 
             ' The broadcast tells running windows that the locale setting changed.
@@ -272,8 +266,7 @@ Partial Public Class Form1
 
             ' Jobs on the From and To days themselves are kept; only earlier and later ones are
             ' removed.
-            temp = "DELETE FROM printJobs Where CDate(SumittedDate) < #" & Format(DateTimePicker1.Value, "MM/dd/yyyy") & "# Or CDate(SumittedDate) > #" & Format(DateTimePicker2.Value, "MM/dd/yyyy") & "#"
-            sqlString = temp
+            sqlString = "DELETE FROM printJobs Where CDate(SumittedDate) < #" & Format(DateTimePicker1.Value, "MM/dd/yyyy") & "# Or CDate(SumittedDate) > #" & Format(DateTimePicker2.Value, "MM/dd/yyyy") & "#"
             cmd.CommandText = sqlString
             cmd.ActiveConnection = DBC
             cmd.Execute()
@@ -281,8 +274,7 @@ Partial Public Class Form1
             ' Some databases have no Deposit table, so its filter is run only when the table
             ' exists.
             If DoesTableExist("Deposit", connstring) = True Then
-                temp = "DELETE FROM Deposit Where CDate(TransactionDate) < #" & Format(DateTimePicker1.Value, "MM/dd/yyyy") & "# Or CDate(TransactionDate) > #" & Format(DateTimePicker2.Value, "MM/dd/yyyy") & "#"
-                sqlString = temp
+                sqlString = "DELETE FROM Deposit Where CDate(TransactionDate) < #" & Format(DateTimePicker1.Value, "MM/dd/yyyy") & "# Or CDate(TransactionDate) > #" & Format(DateTimePicker2.Value, "MM/dd/yyyy") & "#"
                 cmd.CommandText = sqlString
                 cmd.ActiveConnection = DBC
                 cmd.Execute()
@@ -332,9 +324,6 @@ Partial Public Class Form1
 
             ' Whatever TextBox1 holds at this point becomes the system setting again.
             iResult = SetLocaleInfo(lCID, LOCALE_SSHORTDATE, TextBox1.Text)
-            If iResult = False Then
-
-            End If
             Result = PostMessage(HWND_BROADCAST, WM_WININICHANGE, 0, 0)
             Cursor = Cursors.Default
 

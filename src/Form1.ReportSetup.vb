@@ -11,7 +11,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Public Sub AutoExportReport()
-        Dim fso, autorun, newFolder
+        Dim fso, autorun
         Dim strOutputReportName, strFileDirs As String
         Dim previousReportPath As String
 
@@ -32,7 +32,7 @@ Partial Public Class Form1
 
             'create directory for reports
             If Not fso.FolderExists(previousReportPath & "\" & strOutputReportName) Then
-                newFolder = fso.CreateFolder(previousReportPath & "\" & strOutputReportName)
+                fso.CreateFolder(previousReportPath & "\" & strOutputReportName)
             End If
 
             strFileDirs = previousReportPath & "\" & strOutputReportName & "\"

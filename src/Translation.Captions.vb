@@ -14,7 +14,6 @@ Partial Public Class Translation
         Dim sall() As String
         Dim slist As String
         Dim num As String
-        x = New Object
         ' The FileSystemObject is late-bound COM, so calls on x resolve only at run time. This
         ' requires Option Strict Off.
         x = CreateObject("Scripting.FileSystemObject")
@@ -119,11 +118,9 @@ Partial Public Class Translation
 
     End Sub
     Private Function App_Path() As String
-        Dim apppath As String
         ' Paths are built by plain concatenation, such as App_Path() & "Config\…", so this value
         ' must end with a directory separator.
-        apppath = AppDomain.CurrentDomain.BaseDirectory()
-        Return apppath
+        Return AppDomain.CurrentDomain.BaseDirectory()
     End Function
     ''' <summary>
     ''' Field k of the line, counting from 0, goes to box k+2, so a full line has 32 fields. With
@@ -211,7 +208,6 @@ Partial Public Class Translation
     Private Sub GroupList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupList.SelectedIndexChanged
         Dim x As Object
         Dim st As String
-        x = New Object
         ' Any other failing statement, such as a read error, is skipped and the handler carries on.
         On Error Resume Next
         x = CreateObject("Scripting.FileSystemObject")
