@@ -51,11 +51,11 @@ Partial Public Class Form1
             ' Without the master database nothing is copied or deleted and the regional settings
             ' are left as they are.
             If Not fso.FileExists("C:\Temp\printSaverAll.mdb") Then Exit Sub
-            Dim x As Object
-            x = fso.GetFile("C:\Temp\printSaverAll.mdb")
+            Dim myFile As Object
+            myFile = fso.GetFile("C:\Temp\printSaverAll.mdb")
             ' The working copy is refreshed from the master on every run. The delete below then
             ' only trims the copy, and the master keeps every job.
-            x.Copy("C:\Temp\printSaver.mdb")
+            myFile.Copy("C:\Temp\printSaver.mdb")
 
             ' The system short date is set to MM/dd/yyyy below so that CDate and Format inside Jet
             ' read and write the stored dates as month/day/year. Jet's # date literals are always

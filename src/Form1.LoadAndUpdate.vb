@@ -30,18 +30,18 @@ Partial Public Class Form1
     Private Sub SelectReport_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectReport.SelectedIndexChanged
         On Error Resume Next
         Dim Path As String
-        Dim reporName As String
+        Dim reportNumber As String
         ' Report files are named by list position, so the order of the list must match the file
         ' names. The SQL source uses the same number with an "s" in front.
-        reporName = CStr(SelectReport.SelectedIndex)
+        reportNumber = CStr(SelectReport.SelectedIndex)
         If translate.AccessSel.Checked = True Then
             Path = App_Path()
-            crystalReportViewer.ReportSource = Path & "Report\" & reporName & ".rpt"
+            crystalReportViewer.ReportSource = Path & "Report\" & reportNumber & ".rpt"
         Else
             Dim report As New ReportDocument
             Path = App_Path()
-            report.Load(Path & "Report\s" & reporName & ".rpt")
-            SetupReport(report, reporName)
+            report.Load(Path & "Report\s" & reportNumber & ".rpt")
+            SetupReport(report, reportNumber)
         End If
     End Sub
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -11,31 +11,31 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Public Sub AutoExportReport()
-        Dim fso, autorun
+        Dim fso, reportDir
         Dim strOutputReportName, strFileDirs As String
-        Dim previousReportPath As String
+        Dim reportRoot As String
 
         'check if report folder exists
         fso = CreateObject("Scripting.FileSystemObject")
         ' Nothing is exported unless this file exists. TextBox3.Text is joined with no separator,
         ' so it must end in a backslash.
         If fso.FileExists(TextBox3.Text + "config\reportdir") Then
-            autorun = fso.OpenTextFile(TextBox3.Text + "config\reportdir", ForReading, 0)
+            reportDir = fso.OpenTextFile(TextBox3.Text + "config\reportdir", ForReading, 0)
             ' Only the first line of the file is used as the output root. A trailing backslash on
             ' it would double the separator in the paths built below.
-            previousReportPath = autorun.ReadLine
-            autorun.close()
+            reportRoot = reportDir.ReadLine
+            reportDir.close()
 
             ' Folder and file stem is the start date then the end date, each as MMddyyyy, joined
             ' by an underscore: always 8 digits, "_", 8 digits, 17 characters in all.
             strOutputReportName = Format(DateTimePicker1.Value, "MM") & Format(DateTimePicker1.Value, "dd") & Format(DateTimePicker1.Value, "yyyy") & "_" & Format(DateTimePicker2.Value, "MM") & Format(DateTimePicker2.Value, "dd") & Format(DateTimePicker2.Value, "yyyy")
 
             'create directory for reports
-            If Not fso.FolderExists(previousReportPath & "\" & strOutputReportName) Then
-                fso.CreateFolder(previousReportPath & "\" & strOutputReportName)
+            If Not fso.FolderExists(reportRoot & "\" & strOutputReportName) Then
+                fso.CreateFolder(reportRoot & "\" & strOutputReportName)
             End If
 
-            strFileDirs = previousReportPath & "\" & strOutputReportName & "\"
+            strFileDirs = reportRoot & "\" & strOutputReportName & "\"
 
             Dim crReportDocument As ReportDocument
             crReportDocument = New CrystalDecisions.CrystalReports.Engine.ReportDocument()

@@ -7,32 +7,32 @@ Partial Public Class Translation
     ''' Picks the language from Config\language, then loads the current captions from
     ''' Config\treport. Both files are skipped when missing or empty.
     ''' </summary>
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim x As Object
+    Private Sub Translation_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim fso As Object
         Dim st As String
-        Dim smuar() As String
-        Dim sall() As String
+        Dim captionFields() As String
+        Dim languageFields() As String
         Dim slist As String
         Dim num As String
-        ' The FileSystemObject is late-bound COM, so calls on x resolve only at run time. This
+        ' The FileSystemObject is late-bound COM, so calls on fso resolve only at run time. This
         ' requires Option Strict Off.
-        x = CreateObject("Scripting.FileSystemObject")
-        If x.FileExists(App_Path() & "Config\language") = True Then
+        fso = CreateObject("Scripting.FileSystemObject")
+        If fso.FileExists(App_Path() & "Config\language") = True Then
             ' A nonzero length converts to True, so an empty file is skipped.
             If FileLen(App_Path() & "Config\language") Then
                 FileOpen(2, App_Path() & "Config\language", OpenMode.Input)
                 Do While Not (EOF(2))
                     st = LineInput(2)
-                    sall = Split(st, "|")
+                    languageFields = Split(st, "|")
                     ' Only the text before the first "|" is used. Every line not naming English
                     ' overwrites the selection, so the last such line wins.
-                    If sall(0) <> "English" Then GroupList.Text = sall(0)
+                    If languageFields(0) <> "English" Then GroupList.Text = languageFields(0)
                 Loop
                 FileClose(2)
             End If
         End If
 
-        If x.FileExists(App_Path() & "Config\treport") = True Then
+        If fso.FileExists(App_Path() & "Config\treport") = True Then
             ' Nothing compares as 0 here, so an empty file is skipped.
             If FileLen(App_Path() & "Config\treport") <> Nothing Then
                 ' Channel 1 is also used by GroupList_SelectedIndexChanged. It must be closed
@@ -41,75 +41,75 @@ Partial Public Class Translation
                 Do While Not (EOF(1))
                     slist = LineInput(1)
                     ' Each line is "number|…|caption". The second field is ignored. Every line
-                    ' must have at least three fields, or smuar(2) is out of range.
-                    smuar = Split(slist, "|")
-                    num = smuar(0)
+                    ' must have at least three fields, or captionFields(2) is out of range.
+                    captionFields = Split(slist, "|")
+                    num = captionFields(0)
                     ' Numbers outside 2–33 match no case and are ignored.
                     Select Case num
                         Case "2"
-                            _TextPN_2.Text = smuar(2)
+                            _TextPN_2.Text = captionFields(2)
                         Case "3"
-                            _TextPN_3.Text = smuar(2)
+                            _TextPN_3.Text = captionFields(2)
                         Case "4"
-                            _TextPN_4.Text = smuar(2)
+                            _TextPN_4.Text = captionFields(2)
                         Case "5"
-                            _TextPN_5.Text = smuar(2)
+                            _TextPN_5.Text = captionFields(2)
                         Case "6"
-                            _TextPN_6.Text = smuar(2)
+                            _TextPN_6.Text = captionFields(2)
                         Case "7"
-                            _TextPN_7.Text = smuar(2)
+                            _TextPN_7.Text = captionFields(2)
                         Case "8"
-                            _TextPN_8.Text = smuar(2)
+                            _TextPN_8.Text = captionFields(2)
                         Case "9"
-                            _TextPN_9.Text = smuar(2)
+                            _TextPN_9.Text = captionFields(2)
                         Case "10"
-                            _TextPN_10.Text = smuar(2)
+                            _TextPN_10.Text = captionFields(2)
                         Case "11"
-                            _TextPN_11.Text = smuar(2)
+                            _TextPN_11.Text = captionFields(2)
                         Case "12"
-                            _TextPN_12.Text = smuar(2)
+                            _TextPN_12.Text = captionFields(2)
                         Case "13"
-                            _TextPN_13.Text = smuar(2)
+                            _TextPN_13.Text = captionFields(2)
                         Case "14"
-                            _TextPN_14.Text = smuar(2)
+                            _TextPN_14.Text = captionFields(2)
                         Case "15"
-                            _TextPN_15.Text = smuar(2)
+                            _TextPN_15.Text = captionFields(2)
                         Case "16"
-                            _TextPN_16.Text = smuar(2)
+                            _TextPN_16.Text = captionFields(2)
                         Case "17"
-                            _TextPN_17.Text = smuar(2)
+                            _TextPN_17.Text = captionFields(2)
                         Case "18"
-                            _TextPN_18.Text = smuar(2)
+                            _TextPN_18.Text = captionFields(2)
                         Case "19"
-                            _TextPN_19.Text = smuar(2)
+                            _TextPN_19.Text = captionFields(2)
                         Case "20"
-                            _TextPN_20.Text = smuar(2)
+                            _TextPN_20.Text = captionFields(2)
                         Case "21"
-                            _TextPN_21.Text = smuar(2)
+                            _TextPN_21.Text = captionFields(2)
                         Case "22"
-                            _TextPN_22.Text = smuar(2)
+                            _TextPN_22.Text = captionFields(2)
                         Case "23"
-                            _TextPN_23.Text = smuar(2)
+                            _TextPN_23.Text = captionFields(2)
                         Case "24"
-                            _TextPN_24.Text = smuar(2)
+                            _TextPN_24.Text = captionFields(2)
                         Case "25"
-                            _TextPN_25.Text = smuar(2)
+                            _TextPN_25.Text = captionFields(2)
                         Case "26"
-                            _TextPN_26.Text = smuar(2)
+                            _TextPN_26.Text = captionFields(2)
                         Case "27"
-                            _TextPN_27.Text = smuar(2)
+                            _TextPN_27.Text = captionFields(2)
                         Case "28"
-                            _TextPN_28.Text = smuar(2)
+                            _TextPN_28.Text = captionFields(2)
                         Case "29"
-                            _TextPN_29.Text = smuar(2)
+                            _TextPN_29.Text = captionFields(2)
                         Case "30"
-                            _TextPN_30.Text = smuar(2)
+                            _TextPN_30.Text = captionFields(2)
                         Case "31"
-                            _TextPN_31.Text = smuar(2)
+                            _TextPN_31.Text = captionFields(2)
                         Case "32"
-                            _TextPN_32.Text = smuar(2)
+                            _TextPN_32.Text = captionFields(2)
                         Case "33"
-                            _TextPN_33.Text = smuar(2)
+                            _TextPN_33.Text = captionFields(2)
                     End Select
                 Loop
                 FileClose(1)
@@ -130,10 +130,10 @@ Partial Public Class Translation
     Private Sub FillTextBox(ByVal temp As String)
         On Error Resume Next
         Dim contents() As String
-        Dim int32 As Integer
+        Dim boxNumber As Integer
         contents = Split(temp, "|")
-        For int32 = 2 To 33
-            Select Case int32
+        For boxNumber = 2 To 33
+            Select Case boxNumber
                 Case 2
                     _TextPN_2.Text = contents(0)
                 Case 3
@@ -206,13 +206,13 @@ Partial Public Class Translation
     ''' Config\Report\&lt;name&gt;.txt.
     ''' </summary>
     Private Sub GroupList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupList.SelectedIndexChanged
-        Dim x As Object
+        Dim fso As Object
         Dim st As String
         ' Any other failing statement, such as a read error, is skipped and the handler carries on.
         On Error Resume Next
-        x = CreateObject("Scripting.FileSystemObject")
-        If x.FileExists(App_Path() & "Config\" & GroupList.Text) Then
-            If x.FileExists(App_Path() & "Config\" & GroupList.Text) = True Then
+        fso = CreateObject("Scripting.FileSystemObject")
+        If fso.FileExists(App_Path() & "Config\" & GroupList.Text) Then
+            If fso.FileExists(App_Path() & "Config\" & GroupList.Text) = True Then
                 ' An empty caption file leaves the boxes unchanged rather than clearing them.
                 If FileLen(App_Path() & "Config\" & GroupList.Text) <> Nothing Then
                     FileOpen(1, App_Path() & "Config\" & GroupList.Text, OpenMode.Input)
@@ -232,7 +232,7 @@ Partial Public Class Translation
             End If
         Else
             ' Reached only when no extensionless file exists under Config.
-            If x.FileExists(App_Path & "Config\Report\" & GroupList.Text & ".txt") Then
+            If fso.FileExists(App_Path & "Config\Report\" & GroupList.Text & ".txt") Then
                 If FileLen(App_Path & "Config\Report\" & GroupList.Text & ".txt") <> Nothing Then
                     FileOpen(1, App_Path() & "Config\Report\" & GroupList.Text & ".txt", OpenMode.Input)
                     If Err.Number <> 0 Then Exit Sub
