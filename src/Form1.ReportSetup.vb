@@ -141,15 +141,14 @@ Partial Public Class Form1
 
     End Sub
 
-    ''' <summary>
-    ''' The Translation form is created once and reused, so values typed into it persist between
-    ''' openings. SetupReport and GetConnectionInfo read its text boxes, so this link must have been
-    ''' used before either runs.
-    ''' </summary>
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         System.Diagnostics.Process.Start("http://www.vendor.example/print-management/pjr_faq.htm")
     End Sub
 
+    ''' <summary>
+    ''' The Translation form is created once and reused, so values typed into it persist between
+    ''' openings.
+    ''' </summary>
     Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
         'load translations form
         If translate Is Nothing Then
